@@ -1,0 +1,150 @@
+Imports System.Data.SQLite
+
+Public Class frmAddFiles
+    Public myPoint As New Point
+    Public a As Integer
+    Public b As Integer
+
+    Private Sub frmAddFiles_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        'Load category list
+        Dim strCategory As String                   '   String for decrypted category names
+        Dim drData As SQLiteDataReader
+
+        Try
+            drData = OpenDataReader("SELECT CatName FROM Category ORDER BY CatName")
+            While drData.Read
+                strCategory = Decrypt(drData.GetValue(0))
+                cboCategory.Items.Add(strCategory)
+            End While
+            ' With no categories, index 0 throws, the Catch shows the message, and the list stays
+            ' empty.
+            cboCategory.SelectedIndex = 0
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub frmAddFiles_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown, Label4.MouseDown, Label3.MouseDown, Label2.MouseDown
+        ' Store the cursor's offset from the form's corner so the borderless form can be dragged
+        ' by its surface or labels. At (100,50) with a click at (130,70), a=30 and b=20.
+        a = MousePosition.X - Me.Location.X
+        b = MousePosition.Y - Me.Location.Y
+    End Sub
+
+    Private Sub frmAddFiles_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, Label1.MouseMove, Label4.MouseMove, Label3.MouseMove, Label2.MouseMove
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            myPoint = MousePosition
+            ' Subtracting the grab offset keeps the same point under the cursor. A cursor at
+            ' (200,90) moves the form to (170,70).
+            myPoint.X = myPoint.X - a
+            myPoint.Y = myPoint.Y - b
+            Me.Location = myPoint
+        End If
+    End Sub
+
+    Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
+        If dlgAddFiles.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim strFile As String
+
+            For Each strFile In dlgAddFiles.FileNames
+                lstFiles.Items.Add(strFile)
+            Next
+        End If
+    End Sub
+
+    Private Sub cmdAddFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddFolder.Click
+        frmMain.StartProgress()
+        If dlgAddFolder.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim strSubDir As String
+            Dim strFile As String
+
+            ' Only files in the chosen folder and its direct subfolders are listed. Deeper levels
+            ' are not searched.
+            For Each strSubDir In IO.Directory.GetDirectories(dlgAddFolder.SelectedPath)
+                For Each strFile In IO.Directory.GetFiles(strSubDir)
+                    lstFiles.Items.Add(strFile)
+                Next
+            Next
+
+            For Each strFile In IO.Directory.GetFiles(dlgAddFolder.SelectedPath)
+                lstFiles.Items.Add(strFile)
+            Next
+        End If
+        frmMain.EndProgress()
+    End Sub
+
+    Private Sub lstFiles_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstFiles.KeyDown
+        If e.KeyCode = Keys.Delete Then
+            DeleteSelected()
+        End If
+    End Sub
+
+    Private Sub lstFiles_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFiles.SelectedIndexChanged
+        cmdRemove.Enabled = (lstFiles.SelectedItems.Count > 0)
+    End Sub
+
+    Public Sub DeleteSelected()
+        ' Always remove the first selected index and re-read the selection, because each removal
+        ' shifts the later indices.
+        While (lstFiles.SelectedIndices.Count > 0)
+            lstFiles.Items().RemoveAt(lstFiles.SelectedIndices.Item(0))
+        End While
+    End Sub
+
+    Private Sub cmdRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemove.Click
+        DeleteSelected()
+    End Sub
+
+    Private Sub cmdContinue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdContinue.Click
+        Dim strFile As String
+        Dim strSelectedFile As String
+
+        Try
+            If lstFiles.Items.Count > 0 Then
+                frmMain.StartProgress()
+                Dim intCount As Integer = 0
+                Dim strErr As String = ""
+
+                ' Every failed path is kept, one per line, so the message can list them all.
+                For Each strFile In lstFiles.Items
+                    If frmMain.ImportFile(strFile, Nothing, cboCategory.Text) = False Then
+                        strErr &= strFile & vbCr
+                    End If
+                    intCount += 1
+                    ' Percentage of files handled so far: 3 of 4 gives 75.
+                    frmMain.tssProgress.Value = CInt((intCount / lstFiles.Items.Count) * 100)
+                Next
+                If strErr <> "" Then
+                    MessageBox.Show("There was a problem adding files. Please make sure the file(s) are closed, and no other " & _
+                                    "application(s) are accessing them." & vbCr & vbCr & "The following files were not updated:" & _
+                                    vbCr & vbCr & strErr, "Error Importing File", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    ' Deleting originals is only offered when every file imported.
+                    If chkDelOrig.Checked Then
+                        If MessageBox.Show("File(s) added successfully. Would you like to delete the original file(s)?", _
+                                           "Delete Originals", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, _
+                                           MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
+                            intCount = 0
+                            For Each strSelectedFile In lstFiles.Items
+                                If strErr.Contains(strSelectedFile) = False Then
+                                    IO.File.Delete(strSelectedFile)
+                                End If
+                                intCount += 1
+                                frmMain.tssProgress.Value = CInt((intCount / lstFiles.Items.Count) * 100)
+                            Next
+                        End If
+                    End If
+                End If
+            End If
+            ' The main view is refreshed even when the list was empty.
+            frmMain.UpdateCatFileCount()
+            frmMain.LoadFiles()
+        Catch ex As Exception
+
+        Finally
+            ' Runs even when an import throws, so the progress display is always ended.
+            frmMain.EndProgress()
+        End Try
+    End Sub
+
+End Class
