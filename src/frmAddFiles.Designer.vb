@@ -111,6 +111,7 @@ Partial Class frmAddFiles
         Me.cboCategory.Location = New System.Drawing.Point(112, 232)
         Me.cboCategory.Name = "cboCategory"
         Me.cboCategory.Size = New System.Drawing.Size(184, 21)
+        Me.cboCategory.Sorted = True
         Me.cboCategory.TabIndex = 3
         '
         'Label4
