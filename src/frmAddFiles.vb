@@ -84,10 +84,10 @@ Public Class frmAddFiles
     End Sub
 
     Public Sub DeleteSelected()
-        ' Always remove the first selected index and re-read the selection, because each removal
-        ' shifts the later indices.
+        ' Always remove the last selected index and re-read the selection: Mono's ListBox does not
+        ' shift the later selected indices when an item before them is removed.
         While (lstFiles.SelectedIndices.Count > 0)
-            lstFiles.Items().RemoveAt(lstFiles.SelectedIndices.Item(0))
+            lstFiles.Items().RemoveAt(lstFiles.SelectedIndices.Item(lstFiles.SelectedIndices.Count - 1))
         End While
     End Sub
 
