@@ -5,6 +5,12 @@ Module modVault
     ' The vault's data: one SQLite file in the folder that My.Settings.VaultDir names, with the
     ' category names, file names and file contents stored encrypted.
 
+    ' A fixed key and IV, so that equal names encrypt to equal text and a category can be
+    ' matched by its stored name.
+    Private ReadOnly kdfVault As New Rfc2898DeriveBytes("MyComputerVault", Text.Encoding.UTF8.GetBytes("VaultKey"), 1000)
+    Private ReadOnly bytKey() As Byte = kdfVault.GetBytes(32)
+    Private ReadOnly bytIV() As Byte = kdfVault.GetBytes(16)
+
     Private Function OpenConnection() As SQLiteConnection
         ' A relative VaultDir is taken under the program's folder.
         Dim strDir As String = IO.Path.Combine(Application.StartupPath, My.Settings.VaultDir)
@@ -47,19 +53,8 @@ Module modVault
         Return cmdSQL.ExecuteReader(CommandBehavior.CloseConnection)
     End Function
 
-    Private Function CreateCipher() As Aes
-        ' A fixed key and IV, so that equal names encrypt to equal text and a category can be
-        ' matched by its stored name.
-        Dim aesVault As Aes = Aes.Create()
-        Using kdfVault As New Rfc2898DeriveBytes("MyComputerVault", Text.Encoding.UTF8.GetBytes("VaultKey"), 1000)
-            aesVault.Key = kdfVault.GetBytes(32)
-            aesVault.IV = kdfVault.GetBytes(16)
-        End Using
-        Return aesVault
-    End Function
-
     Public Function EncryptBytes(ByVal bytData() As Byte) As Byte()
-        Using aesVault As Aes = CreateCipher(), ctVault As ICryptoTransform = aesVault.CreateEncryptor()
+        Using aesVault As Aes = Aes.Create(), ctVault As ICryptoTransform = aesVault.CreateEncryptor(bytKey, bytIV)
             Return ctVault.TransformFinalBlock(bytData, 0, bytData.Length)
         End Using
     End Function
@@ -71,7 +66,7 @@ Module modVault
     Public Function Decrypt(ByVal strValue As String) As String
         Dim bytData() As Byte = Convert.FromBase64String(strValue)
 
-        Using aesVault As Aes = CreateCipher(), ctVault As ICryptoTransform = aesVault.CreateDecryptor()
+        Using aesVault As Aes = Aes.Create(), ctVault As ICryptoTransform = aesVault.CreateDecryptor(bytKey, bytIV)
             Return Text.Encoding.UTF8.GetString(ctVault.TransformFinalBlock(bytData, 0, bytData.Length))
         End Using
     End Function
