@@ -16,6 +16,7 @@ Public Class frmAddFiles
                 strCategory = Decrypt(drData.GetValue(0))
                 cboCategory.Items.Add(strCategory)
             End While
+            drData.Close()
             ' With no categories, index 0 throws, the Catch shows the message, and the list stays
             ' empty.
             cboCategory.SelectedIndex = 0
@@ -60,10 +61,15 @@ Public Class frmAddFiles
 
             ' Only files in the chosen folder and its direct subfolders are listed. Deeper levels
             ' are not searched.
+            ' A subfolder that can't be read is named in a message and skipped.
             For Each strSubDir In IO.Directory.GetDirectories(dlgAddFolder.SelectedPath)
-                For Each strFile In IO.Directory.GetFiles(strSubDir)
-                    lstFiles.Items.Add(strFile)
-                Next
+                Try
+                    For Each strFile In IO.Directory.GetFiles(strSubDir)
+                        lstFiles.Items.Add(strFile)
+                    Next
+                Catch ex As UnauthorizedAccessException
+                    MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
             Next
 
             For Each strFile In IO.Directory.GetFiles(dlgAddFolder.SelectedPath)
@@ -136,14 +142,14 @@ Public Class frmAddFiles
                     End If
                 End If
             End If
-            ' The main view is refreshed even when the list was empty.
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ' Runs even when an import or a delete throws, so the progress display is always ended
+            ' and the main view is refreshed, even when the list was empty.
+            frmMain.EndProgress()
             frmMain.UpdateCatFileCount()
             frmMain.LoadFiles()
-        Catch ex As Exception
-
-        Finally
-            ' Runs even when an import throws, so the progress display is always ended.
-            frmMain.EndProgress()
         End Try
     End Sub
 

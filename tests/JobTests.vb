@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Runtime.InteropServices
 Imports MyComputerVault
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -20,6 +21,7 @@ Public Class JobTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        setfsuid(0)
         MainForm.Dispose()
         IO.Directory.Delete(strDir, True)
     End Sub
@@ -48,9 +50,27 @@ Public Class JobTests
     End Function
 
     Private Shared Sub WhenDialogOpens(ByVal frmOwner As Form, ByVal actDialog As Action(Of Form))
-        ' Runs once the modal dialog that the next call opens is showing.
-        frmOwner.BeginInvoke(New MethodInvoker(Sub() actDialog(Application.OpenForms(Application.OpenForms.Count - 1))))
+        ' Runs once a modal dialog shows over the owner: the timer ticks in the dialog's own loop.
+        Dim tmrWait As New Timer With {.Interval = 50}
+        AddHandler tmrWait.Tick, Sub()
+                                     Dim frmTop As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                                     If frmOwner.IsDisposed OrElse frmTop IsNot frmOwner Then
+                                         tmrWait.Dispose()
+                                         If Not frmOwner.IsDisposed Then actDialog(frmTop)
+                                     End If
+                                 End Sub
+        tmrWait.Start()
     End Sub
+
+    ' The tests run as root; setfsuid(65534) makes this thread reach files as the user nobody, so
+    ' that access can be denied, and setfsuid(0) ends that.
+    <DllImport("libc")>
+    Private Shared Function setfsuid(ByVal intUid As Integer) As Integer
+    End Function
+
+    <DllImport("libc")>
+    Private Shared Function chmod(ByVal strPath As String, ByVal intMode As Integer) As Integer
+    End Function
 
     <Fact>
     Public Sub StartOpensTheMainWindowWhoseButtonOpensTheAddFilesDialog()
@@ -114,17 +134,29 @@ Public Class JobTests
     <Fact>
     Public Sub AddFolderListsTheFilesOfTheFolderAndItsDirectSubfoldersWithProgressShown()
         Dim blnProgress As Boolean
+        Dim strError As String = ""
 
+        ' A subfolder that the user can't read is named in an error message and skipped.
+        IO.Directory.CreateDirectory(FilePath("locked"))
+        IO.File.WriteAllText(FilePath("locked/x.txt"), "x")
+        chmod(FilePath("locked"), &O700)
         Using dlgAdd As New frmAddFiles
             dlgAdd.Show()
             dlgAdd.dlgAddFolder.SelectedPath = FilePath("")
             WhenDialogOpens(dlgAdd, Sub(frmDialog)
                                         blnProgress = MainForm.tssProgress.Visible
+                                        setfsuid(65534)
                                         frmDialog.AcceptButton.PerformClick()
+                                        WhenDialogOpens(dlgAdd, Sub(frmError)
+                                                                    strError = frmError.Text
+                                                                    setfsuid(0)
+                                                                    frmError.Close()
+                                                                End Sub)
                                     End Sub)
             dlgAdd.cmdAddFolder.PerformClick()
             Assert.Equal({FilePath("a.txt"), FilePath("b.txt"), FilePath("sub/c.txt")}, Listed(dlgAdd.lstFiles.Items).OrderBy(Function(strFile) strFile))
         End Using
+        Assert.Equal("Error", strError)
         Assert.True(blnProgress)
         Assert.False(MainForm.tssProgress.Visible)
     End Sub
@@ -161,6 +193,27 @@ Public Class JobTests
         Assert.Equal("Pictures", MainForm.lvwFiles.Items(0).SubItems(1).Text)
         Assert.DoesNotContain("a.txt", VaultText())
         Assert.DoesNotContain("alpha", VaultText())
+        Assert.True(IO.File.Exists(FilePath("a.txt")))
+
+        ' An original that can't be deleted is named in an error message, and the main view still
+        ' shows what was imported.
+        Dim strError As String = ""
+        Using dlgAdd As New frmAddFiles
+            dlgAdd.Show()
+            dlgAdd.lstFiles.Items.Add(FilePath("a.txt"))
+            WhenDialogOpens(dlgAdd, Sub(frmAsk)
+                                        setfsuid(65534)
+                                        frmAsk.Controls.OfType(Of Button)().Single(Function(cmdAnswer) cmdAnswer.Text = "Yes").PerformClick()
+                                        WhenDialogOpens(dlgAdd, Sub(frmError)
+                                                                    strError = frmError.Text
+                                                                    setfsuid(0)
+                                                                    frmError.Close()
+                                                                End Sub)
+                                    End Sub)
+            dlgAdd.cmdContinue.PerformClick()
+        End Using
+        Assert.Equal("Error", strError)
+        Assert.Equal({"Documents (1)", "Other (0)", "Pictures (3)"}, Listed(MainForm.lstCategories.Items))
         Assert.True(IO.File.Exists(FilePath("a.txt")))
     End Sub
 
