@@ -2,8 +2,8 @@ Imports System.Data.SQLite
 
 Public Class frmAddFiles
     Public myPoint As New Point
-    Public a As Integer
-    Public b As Integer
+    Public intOffsetX As Integer
+    Public intOffsetY As Integer
 
     Private Sub frmAddFiles_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Load category list
@@ -27,18 +27,17 @@ Public Class frmAddFiles
 
     Private Sub frmAddFiles_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown, Label4.MouseDown, Label3.MouseDown, Label2.MouseDown
         ' Store the cursor's offset from the form's corner so the borderless form can be dragged
-        ' by its surface or labels. At (100,50) with a click at (130,70), a=30 and b=20.
-        a = MousePosition.X - Me.Location.X
-        b = MousePosition.Y - Me.Location.Y
+        ' by its surface or labels.
+        intOffsetX = MousePosition.X - Me.Location.X
+        intOffsetY = MousePosition.Y - Me.Location.Y
     End Sub
 
     Private Sub frmAddFiles_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, Label1.MouseMove, Label4.MouseMove, Label3.MouseMove, Label2.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
             myPoint = MousePosition
-            ' Subtracting the grab offset keeps the same point under the cursor. A cursor at
-            ' (200,90) moves the form to (170,70).
-            myPoint.X = myPoint.X - a
-            myPoint.Y = myPoint.Y - b
+            ' Subtracting the grab offset keeps the same point under the cursor.
+            myPoint.X = myPoint.X - intOffsetX
+            myPoint.Y = myPoint.Y - intOffsetY
             Me.Location = myPoint
         End If
     End Sub
