@@ -7,14 +7,12 @@ Public Class frmAddFiles
 
     Private Sub frmAddFiles_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Load category list
-        Dim strCategory As String                   '   String for decrypted category names
         Dim drData As SQLiteDataReader
 
         Try
             drData = OpenDataReader("SELECT CatName FROM Category ORDER BY CatName")
             While drData.Read
-                strCategory = Decrypt(drData.GetValue(0))
-                cboCategory.Items.Add(strCategory)
+                cboCategory.Items.Add(Decrypt(drData.GetValue(0)))
             End While
             drData.Close()
             ' With no categories, index 0 throws, the Catch shows the message, and the list stays
