@@ -114,7 +114,7 @@ Public Class frmAddFiles
                         strErr &= strFile & vbCr
                     End If
                     intCount += 1
-                    ' Percentage of files handled so far: 3 of 4 gives 75.
+                    ' Percentage of files handled so far.
                     frmMain.tssProgress.Value = CInt((intCount / lstFiles.Items.Count) * 100)
                 Next
                 If strErr <> "" Then
